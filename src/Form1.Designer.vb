@@ -65,11 +65,11 @@ Partial Class Form1
         '
         'Label1
         '
-        Me.Label1.Font = New System.Drawing.Font("Century", 26.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Font = New System.Drawing.Font("Century", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label1.Location = New System.Drawing.Point(8, 16)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(56, 32)
+        Me.Label1.Size = New System.Drawing.Size(49, 32)
         Me.Label1.TabIndex = 4
         Me.Label1.Text = "00"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -107,22 +107,22 @@ Partial Class Form1
         '
         'Label2
         '
-        Me.Label2.Font = New System.Drawing.Font("Century", 26.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Font = New System.Drawing.Font("Century", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label2.Location = New System.Drawing.Point(61, 16)
+        Me.Label2.Location = New System.Drawing.Point(65, 16)
         Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(56, 32)
+        Me.Label2.Size = New System.Drawing.Size(47, 32)
         Me.Label2.TabIndex = 7
         Me.Label2.Text = "00"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label3
         '
-        Me.Label3.Font = New System.Drawing.Font("Century", 26.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Font = New System.Drawing.Font("Century", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label3.Location = New System.Drawing.Point(115, 16)
+        Me.Label3.Location = New System.Drawing.Point(120, 16)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(56, 32)
+        Me.Label3.Size = New System.Drawing.Size(51, 32)
         Me.Label3.TabIndex = 8
         Me.Label3.Text = "00"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -142,7 +142,7 @@ Partial Class Form1
         '
         'Label5
         '
-        Me.Label5.Font = New System.Drawing.Font("Century", 26.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Font = New System.Drawing.Font("Century", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label5.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label5.Location = New System.Drawing.Point(112, 14)
         Me.Label5.Name = "Label5"
@@ -153,7 +153,7 @@ Partial Class Form1
         '
         'Label4
         '
-        Me.Label4.Font = New System.Drawing.Font("Century", 26.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Font = New System.Drawing.Font("Century", 20.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label4.Location = New System.Drawing.Point(57, 15)
         Me.Label4.Name = "Label4"
