@@ -307,6 +307,8 @@ Public Class Form1
         ShowInTaskbar = True
 
         WindowState = FormWindowState.Normal
+        '最小化で隠したフォームを再表示する
+        Me.Show()
 
 
     End Sub
@@ -348,10 +350,10 @@ Public Class Form1
     End Sub
 
     Private Sub NotifyIcon1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NotifyIcon1.Click
-        ' Show comes first because the form was hidden on minimize.
-        Me.Show()
+        ' The form was hidden on minimize; it is shown once restored, or its minimized state hides it again.
         Me.ShowInTaskbar = True
         Me.WindowState = FormWindowState.Normal
+        Me.Show()
         Me.NotifyIcon1.Visible = False
     End Sub
 
