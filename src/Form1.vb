@@ -116,6 +116,7 @@ Public Class Form1
 
         _Timer = New System.Timers.Timer
         AddHandler _Timer.Elapsed, AddressOf Me.TimerRun
+        _Timer.SynchronizingObject = Me 'イベントはフォームのスレッドで実行
         _Timer.Interval = 1000 '実行間隔を1000msecに設定
         _Timer.AutoReset = True '開始イベントハンドラでは繰り返し実行
         _Timer.Start() 'タイマー起動
@@ -437,6 +438,7 @@ Public Class Form1
 
 
         _Timer.Interval = 150 '実行間隔を150msecに設定
+        _Timer.SynchronizingObject = Me 'イベントはフォームのスレッドで実行
         _Timer.AutoReset = True '開始イベントハンドラでは繰り返し実行
         _Timer.Start() 'タイマー起動
 

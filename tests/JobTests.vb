@@ -32,8 +32,11 @@ Public Class JobTests
     <Fact> Public Sub StartCountsDownOnceASecond()
         WithForm("000005",
             Sub(f)
+                Dim offThread = False
+                AddHandler f.Label3.TextChanged, Sub() offThread = offThread Or f.Label3.InvokeRequired
                 Run(f, AddressOf f.MenuItem4.PerformClick, 1400)
                 Assert.Equal("00:00:04", Digits(f))
+                Assert.False(offThread)
                 Assert.Equal("STOP,ABOUT", Shown(f.MainMenu1))
                 Assert.Equal("STOP,Show,-,ABOUT,-,Exit", Shown(f.NotifyIcon1.ContextMenu))
             End Sub)

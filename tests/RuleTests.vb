@@ -17,9 +17,12 @@ Public Class RuleTests
     <Fact> Public Sub HoldingRepeatsEvery150MsUntilRelease()
         WithForm("",
             Sub(f)
+                Dim offThread = False
+                AddHandler f.Label2.TextChanged, Sub() offThread = offThread Or f.Label2.InvokeRequired
                 Mouse(f.Label2, "mousedown 1 sleep 0.7 mouseup 1")
                 Dim held = Integer.Parse(f.Label2.Text)
                 Assert.InRange(held, 4, 6)
+                Assert.False(offThread)
                 Pump(500)
                 Assert.Equal(held, Integer.Parse(f.Label2.Text))
             End Sub)
