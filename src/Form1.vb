@@ -384,21 +384,25 @@ Public Class Form1
         Dim sr As StreamReader
         Dim RStr As String = ""
 
-        ' Code page 932 is Shift_JIS.
-        sr = New StreamReader(FileName, Encoding.GetEncoding(932))
-        RStr = sr.ReadToEnd
-        sr.Close()
+        ' Code page 932 is Shift_JIS. A folder or a file that can't be read leaves RStr empty.
+        Try
+            sr = New StreamReader(FileName, Encoding.GetEncoding(932))
+            RStr = sr.ReadToEnd
+            sr.Close()
+        Catch ex As IOException
+        Catch ex As UnauthorizedAccessException
+        End Try
 
         ' Only exact shapes are read: "HHMMSS" with six characters and no colon, or "HH:MM:SS"
-        ' with eight; e.g. "013000" sets 01, 30, 00. A trailing line break changes the length, so
-        ' such a file leaves the labels untouched.
-        If RStr.Length = 6 And RStr.IndexOf(":") = -1 Then
+        ' with eight; e.g. "013000" sets 01, 30, 00. A trailing line break changes the length and
+        ' a non-digit where a number is read breaks the pattern, so such a file leaves the labels untouched.
+        If RStr.Length = 6 And RStr.IndexOf(":") = -1 And RStr Like "[0-9][0-9][0-9][0-9][0-9][0-9]" Then
 
             Label1.Text = RStr.Substring(0, 2)
             Label2.Text = RStr.Substring(2, 2)
             Label3.Text = RStr.Substring(4, 2)
 
-        ElseIf RStr.Length = 8 And RStr.IndexOf(":") <> -1 Then
+        ElseIf RStr.Length = 8 And RStr.IndexOf(":") <> -1 And RStr Like "[0-9][0-9]?[0-9][0-9]?[0-9][0-9]" Then
 
             Label1.Text = RStr.Substring(0, 2)
             Label2.Text = RStr.Substring(3, 2)

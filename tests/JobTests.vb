@@ -90,6 +90,12 @@ Public Class JobTests
                 Assert.Equal(DragDropEffects.Copy, e.Effect)
                 Raise(f, "OnDragDrop", e)
                 Assert.Equal("00:20:00", Digits(f))
+                ' Neither a file with other than digits nor a folder changes them, or throws.
+                WriteTimeFile(dropped, "12345a")
+                For Each path In {dropped, IO.Path.GetDirectoryName(dropped)}
+                    Raise(f, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {path}), 0, 0, 0, DragDropEffects.All, DragDropEffects.Copy))
+                Next
+                Assert.Equal("00:20:00", Digits(f))
             End Sub)
     End Sub
 

@@ -73,8 +73,9 @@ Public Class RuleTests
 
     <Fact> Public Sub TimeFileTakesSixDigitsOrTheColonForm()
         WithForm("01:30:00", Sub(f) Assert.Equal("01:30:00", Digits(f)))
-        ' A trailing line break is another shape: the digits are left as they are.
+        ' A trailing line break is another shape, and a letter no digit: the digits are left as they are.
         WithForm("013000" + vbCrLf, Sub(f) Assert.Equal("00:00:00", Digits(f)))
+        WithForm("01:3x:00", Sub(f) Assert.Equal("00:00:00", Digits(f)))
     End Sub
 
     <Fact> Public Sub DragEnterTakesOnlyFiles()
