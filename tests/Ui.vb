@@ -71,9 +71,14 @@ Friend Module Ui
         Loop While clock.ElapsedMilliseconds < ms
     End Sub
 
-    ''' <summary>Moves the pointer onto the control, to its middle by default, and runs the xdotool commands there.</summary>
+    ''' <summary>
+    ''' Moves the pointer onto the control, to the middle of the part the window shows by default, and
+    ''' runs the xdotool commands there. The window manager sometimes holds a later window of this
+    ''' process to the form's MaximumSize, unscaled, so that the seconds are partly cut off.
+    ''' </summary>
     Friend Sub Mouse(c As Control, commands As String, Optional at As Drawing.Point? = Nothing)
-        Dim p = c.PointToScreen(If(at, New Drawing.Point(c.Width \ 2, c.Height \ 2)))
+        Dim shown = Drawing.Rectangle.Intersect(c.RectangleToScreen(c.ClientRectangle), c.FindForm().RectangleToScreen(c.FindForm().ClientRectangle))
+        Dim p = If(at.HasValue, c.PointToScreen(at.Value), New Drawing.Point(shown.X + shown.Width \ 2, shown.Y + shown.Height \ 2))
         Dim xdotool = Process.Start(New ProcessStartInfo("xdotool", $"mousemove {p.X} {p.Y} sleep 0.3 {commands}") With {.UseShellExecute = False})
         While Not xdotool.HasExited
             Pump(20)
