@@ -396,13 +396,13 @@ Public Class Form1
         ' Only exact shapes are read: "HHMMSS" with six characters and no colon, or "HH:MM:SS"
         ' with eight; e.g. "013000" sets 01, 30, 00. A trailing line break changes the length and
         ' a non-digit where a number is read breaks the pattern, so such a file leaves the labels untouched.
-        If RStr.Length = 6 And RStr.IndexOf(":") = -1 And RStr Like "[0-9][0-9][0-9][0-9][0-9][0-9]" Then
+        If RStr Like "[0-9][0-9][0-9][0-9][0-9][0-9]" Then
 
             Label1.Text = RStr.Substring(0, 2)
             Label2.Text = RStr.Substring(2, 2)
             Label3.Text = RStr.Substring(4, 2)
 
-        ElseIf RStr.Length = 8 And RStr.IndexOf(":") <> -1 And RStr Like "[0-9][0-9]?[0-9][0-9]?[0-9][0-9]" Then
+        ElseIf RStr.IndexOf(":") <> -1 And RStr Like "[0-9][0-9]?[0-9][0-9]?[0-9][0-9]" Then
 
             Label1.Text = RStr.Substring(0, 2)
             Label2.Text = RStr.Substring(3, 2)
