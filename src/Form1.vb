@@ -40,7 +40,7 @@ Public Class Form1
     ''' Passing False sets the running state: START and CLEAR are hidden in both menus, STOP is
     ''' shown, and _tFlg becomes 1 so label clicks are ignored. True reverses all of it.
     ''' </summary>
-    Private Function Button_Enable(ByVal Bool As Boolean)
+    Private Sub Button_Enable(ByVal Bool As Boolean)
 
         MenuItem4.Visible = Bool
         MenuItem6.Visible = Bool
@@ -60,7 +60,7 @@ Public Class Form1
 
         End If
 
-    End Function
+    End Sub
 
     '****************************************************************************************************
     '* 概要  ：スタートボタン処理
@@ -380,7 +380,7 @@ Public Class Form1
 
     End Sub
 
-    Private Function Read_File(ByVal FileName As String)
+    Private Sub Read_File(ByVal FileName As String)
         Dim sr As StreamReader
         Dim RStr As String = ""
 
@@ -412,7 +412,7 @@ Public Class Form1
 
         Me.Update()
 
-    End Function
+    End Sub
 
 
     Private Sub Label_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown, Label2.MouseDown, Label3.MouseDown
