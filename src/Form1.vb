@@ -80,9 +80,9 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click, MenuItem4.Click
 
-        _Hour(1) = Int32.Parse(Label1.Text.ToString())
-        _Min(1) = Int32.Parse(Label2.Text.ToString())
-        _Sec(1) = Int32.Parse(Label3.Text.ToString())
+        _Hour(1) = Int32.Parse(Label1.Text)
+        _Min(1) = Int32.Parse(Label2.Text)
+        _Sec(1) = Int32.Parse(Label3.Text)
 
         ' All labels at zero means "repeat the last duration": index 0 is copied back, so Clear
         ' followed by Start reruns the previous time. A start with nothing ever set is refused.
@@ -464,7 +464,7 @@ Public Class Form1
 
         ' Direction comes from the button held at each call: left counts up and wraps from the
         ' limit to 00, right counts down and wraps from 00 to the limit.
-        Dim LVal As Integer = Int32.Parse(Ltxt.Text.ToString())
+        Dim LVal As Integer = Int32.Parse(Ltxt.Text)
 
         '上ボタンが押されているか？
         If (Control.MouseButtons And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
