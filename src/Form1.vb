@@ -1,7 +1,6 @@
 Imports System.Timers
 Imports System.IO
 Imports System.Text
-Imports System.Threading
 
 Public Class Form1
     Inherits System.Windows.Forms.Form
