@@ -36,8 +36,8 @@ Public Class Form1
     Private _tFlg As Integer
 
     ''' <summary>
-    ''' Passing False sets the running state: START and CLEAR are hidden in both menus, STOP is
-    ''' shown, and _tFlg becomes 1 so label clicks are ignored. True reverses all of it.
+    ''' Passing False sets the running state: START is hidden in both menus and CLEAR in the main
+    ''' menu, STOP is shown, and _tFlg becomes 1 so label clicks are ignored. True reverses all of it.
     ''' </summary>
     Private Sub Button_Enable(ByVal Bool As Boolean)
 
